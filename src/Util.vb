@@ -67,7 +67,7 @@ Module Util
 
     '読みを取得する（ただしカタカナ）
     Public Function GetKana(ByRef csv As String) As String
-        Dim words As String() = (csv).Split(",")
+        Dim words As String() = csv.Split(",")
         ' Takes the second-to-last field, e.g. index 7 of a 9-field line. Input with no comma
         ' throws.
         Return words(words.Count - 2)
@@ -75,7 +75,7 @@ Module Util
 
     '品詞小分類を取得する
     Public Function GetShi(ByRef csv As String) As String
-        Dim words As String() = (csv).Split(",")
+        Dim words As String() = csv.Split(",")
         ' Input with no comma is returned whole.
         Return words(0)
     End Function
