@@ -34,7 +34,7 @@ Module Util
         'ｱﾌﾟﾘｹｰｼｮﾝの起動
         p.Start()
         '出力を読み取る
-        Dim results As String = p.StandardOutput.ReadToEnd()
+        p.StandardOutput.ReadToEnd()
         'WaitForExitはReadToEndの後である必要がある
         'bug : http://support.microsoft.com/kb/822593/ja
         p.WaitForExit()
